@@ -7,6 +7,7 @@ Public Class Form1Tests
     Const Watch As String = "http://www.youtube.com/watch?v="
     Shared ReadOnly SiteLog As String = Environment.GetEnvironmentVariable("SITE_LOG")
     Shared ReadOnly Log As String = Split(Path.GetTempPath, ":")(0) & ":/YouTube Desktop/log.txt"
+    Shared ReadOnly Here As String = AppDomain.CurrentDomain.BaseDirectory
 
     Private Shared Sub WaitFor(condition As Func(Of Boolean))
         Dim give As Date = Date.Now.AddSeconds(20)
@@ -48,7 +49,7 @@ Public Class Form1Tests
     <Fact>
     Public Sub StartEndsByItselfOnlyInTheMonthsOfItsCheck()
         Dim ends As Boolean = Date.Now.Year = 2014 OrElse Date.Now.Month >= 10
-        Using program As Process = Process.Start(New ProcessStartInfo("mono", "yd32.exe") With {.UseShellExecute = False, .RedirectStandardError = True})
+        Using program As Process = Process.Start(New ProcessStartInfo("mono", Path.Combine(Here, "yd32.exe")) With {.UseShellExecute = False, .RedirectStandardError = True})
             Assert.Equal(ends, program.WaitForExit(5000))
             If ends Then
                 Assert.Equal(0, program.ExitCode)
@@ -134,7 +135,7 @@ Public Class Form1Tests
 
     <Theory, InlineData("exit"), InlineData("escape")>
     Public Sub ExitAndEscapeEndTheProgram(way As String)
-        Using child As Process = Process.Start(New ProcessStartInfo("mono", "yd32.Tests.exe " & way) With {.UseShellExecute = False})
+        Using child As Process = Process.Start(New ProcessStartInfo("mono", Path.Combine(Here, "yd32.Tests.exe") & " " & way) With {.UseShellExecute = False})
             Assert.True(child.WaitForExit(10000))
             Assert.Equal(0, child.ExitCode)
         End Using
