@@ -7,7 +7,8 @@ Module Site
     Sub Main(args As String())
         Dim videos As New Dictionary(Of String, String)
         For Each line As String In File.ReadAllLines(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "videos.txt"))
-            videos(line.Split(ControlChars.Tab)(0)) = line.Split(ControlChars.Tab)(1)
+            Dim fields As String() = line.Split(ControlChars.Tab)
+            videos(fields(0)) = fields(1)
         Next
         Dim listener As New Sockets.TcpListener(IPAddress.Loopback, CInt(args(0)))
         listener.Start()
