@@ -5,6 +5,7 @@ set -e
 cd "$(dirname "$0")"
 out=$PWD/out
 for p in src stubs/engine stubs/site stubs/companion; do dotnet build -nologo -v q -o "$out" $p; done
+dotnet restore -v q tests
 drive=$out/drive/C:
 mkdir -p "$drive/tmp" "$drive/YouTube Desktop"
 for n in play player unins; do cp "$out/companion.exe" "$drive/YouTube Desktop/$n.exe"; done
