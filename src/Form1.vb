@@ -138,6 +138,7 @@ Public Class Form1
     Private Sub UninstallToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UninstallToolStripMenuItem.Click
         On Error Resume Next
         Shell(Split(Environ("temp"), ":")(0) & ":\youtube desktop\unins.exe /u", AppWinStyle.NormalFocus)
+        If Err.Number <> 0 Then MsgBox("Cannot start the uninstaller.", MsgBoxStyle.Exclamation, "YouTube Desktop")
 
 
     End Sub

@@ -116,6 +116,13 @@ Public Class Form1Tests
         Dim form As New yd32.Form1
         form.UninstallToolStripMenuItem.PerformClick()
         WaitFor(Function() LogLines().Contains("unins.exe /u"))
+        Dim unins As String = Split(Path.GetTempPath, ":")(0) & ":/YouTube Desktop/unins.exe"
+        File.Move(unins, unins & ".kept")
+        Try
+            Assert.Equal("Cannot start the uninstaller.", BoxText(AddressOf form.UninstallToolStripMenuItem.PerformClick))
+        Finally
+            File.Move(unins & ".kept", unins)
+        End Try
     End Sub
 
     <Fact>
