@@ -116,7 +116,7 @@ Public Class Form1Tests
         Dim form As New yd32.Form1
         form.UninstallToolStripMenuItem.PerformClick()
         WaitFor(Function() LogLines().Contains("unins.exe /u"))
-        Dim unins As String = Split(Path.GetTempPath, ":")(0) & ":/YouTube Desktop/unins.exe"
+        Dim unins As String = Path.Combine(Path.GetDirectoryName(Log), "unins.exe")
         File.Move(unins, unins & ".kept")
         Try
             Assert.Equal("Cannot start the uninstaller.", BoxText(AddressOf form.UninstallToolStripMenuItem.PerformClick))
