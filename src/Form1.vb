@@ -44,9 +44,9 @@ Public Class Form1
     End Sub
 
     Private Sub WebBrowser1_DocumentTitleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles WebBrowser1.DocumentTitleChanged
-        If WebBrowser1.DocumentTitle.ToString = "" Then
+        If WebBrowser1.DocumentTitle = "" Then
         Else
-            Me.Text = WebBrowser1.DocumentTitle.ToString.Replace(" - YouTube", "") & " - YouTube Desktop"
+            Me.Text = WebBrowser1.DocumentTitle.Replace(" - YouTube", "") & " - YouTube Desktop"
         End If
     End Sub
 
@@ -63,11 +63,11 @@ Public Class Form1
                     Exit Sub
                 End If
             Next
-            Shell(Split(System.IO.Path.GetTempPath, ":")(0) & ":\YouTube Desktop\play.exe " & "[-ID-]" & desc1.ToString, AppWinStyle.NormalNoFocus)
-            Shell(Split(System.IO.Path.GetTempPath, ":")(0) & ":\YouTube Desktop\play.exe " & "[-ID-]" & desc1.ToString, AppWinStyle.NormalNoFocus)
-            Shell(Split(System.IO.Path.GetTempPath, ":")(0) & ":\YouTube Desktop\play.exe " & "[-ID-]" & desc1.ToString, AppWinStyle.NormalNoFocus)
-            Shell(Split(System.IO.Path.GetTempPath, ":")(0) & ":\YouTube Desktop\play.exe " & "[-ID-]" & desc1.ToString, AppWinStyle.NormalNoFocus)
-            Shell(Split(System.IO.Path.GetTempPath, ":")(0) & ":\YouTube Desktop\play.exe " & "[-ID-]" & desc1.ToString, AppWinStyle.NormalNoFocus)
+            Shell(Split(System.IO.Path.GetTempPath, ":")(0) & ":\YouTube Desktop\play.exe " & "[-ID-]" & desc1, AppWinStyle.NormalNoFocus)
+            Shell(Split(System.IO.Path.GetTempPath, ":")(0) & ":\YouTube Desktop\play.exe " & "[-ID-]" & desc1, AppWinStyle.NormalNoFocus)
+            Shell(Split(System.IO.Path.GetTempPath, ":")(0) & ":\YouTube Desktop\play.exe " & "[-ID-]" & desc1, AppWinStyle.NormalNoFocus)
+            Shell(Split(System.IO.Path.GetTempPath, ":")(0) & ":\YouTube Desktop\play.exe " & "[-ID-]" & desc1, AppWinStyle.NormalNoFocus)
+            Shell(Split(System.IO.Path.GetTempPath, ":")(0) & ":\YouTube Desktop\play.exe " & "[-ID-]" & desc1, AppWinStyle.NormalNoFocus)
             Dim title1 As String = WebBrowser1.DocumentTitle.Replace(" - YouTube", "")
             Do While title1.Contains("---TITLE---")
                 title1 = title1.Replace("---TITLE---", "")
