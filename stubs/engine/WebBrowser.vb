@@ -42,12 +42,12 @@ Public Class Engine
 
     Public Overrides Function Invoke(msg As IMessage) As IMessage
         If TypeOf msg Is IConstructionCallMessage Then Return EnterpriseServicesHelper.CreateConstructionReturnMessage(msg, GetTransparentProxy())
-        Dim kall As IMethodCallMessage = msg
-        Dim name As String = kall.MethodName
+        Dim methodCall As IMethodCallMessage = msg
+        Dim name As String = methodCall.MethodName
         Dim result As Object = Nothing
         Select Case name
             Case "Load"
-                control = System.Windows.Forms.Control.FromHandle(kall.Args(0))
+                control = System.Windows.Forms.Control.FromHandle(methodCall.Args(0))
                 result = True
             Case "get_Navigation"
                 result = GetTransparentProxy()
@@ -58,9 +58,9 @@ Public Class Engine
             Case "get_CanGoForward"
                 result = index < history.Count - 1
             Case "Go"
-                If kall.ArgCount = 1 AndAlso TypeOf kall.Args(0) Is String Then
+                If methodCall.ArgCount = 1 AndAlso TypeOf methodCall.Args(0) Is String Then
                     history.RemoveRange(index + 1, history.Count - index - 1)
-                    history.Add(kall.Args(0))
+                    history.Add(methodCall.Args(0))
                     Open(history.Count - 1)
                 End If
             Case "Back", "Forward"
@@ -72,10 +72,10 @@ Public Class Engine
                     Dim key As String = name.Substring(name.IndexOf("_") + 1)
                     Dim current As [Delegate] = Nothing
                     handlers.TryGetValue(key, current)
-                    handlers(key) = If(name.StartsWith("add_"), [Delegate].Combine(current, kall.Args(0)), [Delegate].Remove(current, kall.Args(0)))
+                    handlers(key) = If(name.StartsWith("add_"), [Delegate].Combine(current, methodCall.Args(0)), [Delegate].Remove(current, methodCall.Args(0)))
                 End If
         End Select
-        Return New ReturnMessage(result, Nothing, 0, Nothing, kall)
+        Return New ReturnMessage(result, Nothing, 0, Nothing, methodCall)
     End Function
 
     Private Sub Raise(name As String, e As EventArgs)
@@ -124,8 +124,8 @@ Public Class Engine
         End Sub
 
         Public Overrides Function Invoke(msg As IMessage) As IMessage
-            Dim kall As IMethodCallMessage = msg
-            Return New ReturnMessage(If(kall.MethodName = "get_Url", url, title), Nothing, 0, Nothing, kall)
+            Dim methodCall As IMethodCallMessage = msg
+            Return New ReturnMessage(If(methodCall.MethodName = "get_Url", url, title), Nothing, 0, Nothing, methodCall)
         End Function
     End Class
 End Class
