@@ -10,8 +10,8 @@ Public Class Form1Tests
     Shared ReadOnly Here As String = AppDomain.CurrentDomain.BaseDirectory
 
     Private Shared Sub WaitFor(condition As Func(Of Boolean))
-        Dim give As Date = Date.Now.AddSeconds(20)
-        Do Until condition() OrElse Date.Now > give
+        Dim deadline As Date = Date.Now.AddSeconds(20)
+        Do Until condition() OrElse Date.Now > deadline
             Application.DoEvents()
             Threading.Thread.Sleep(10)
         Loop
