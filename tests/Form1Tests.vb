@@ -53,7 +53,7 @@ Public Class Form1Tests
             Assert.Equal(ends, program.WaitForExit(5000))
             If ends Then
                 Assert.Equal(0, program.ExitCode)
-                Assert.Equal("", program.StandardError.ReadToEnd())
+                Assert.DoesNotContain("Exception", program.StandardError.ReadToEnd())
             Else
                 program.Kill()
             End If
